@@ -59,9 +59,12 @@ Public Class frmPrincipale
             MsgBox("La cartella selezionata come destinazione non esiste.", MsgBoxStyle.Information, "Parametri non validi")
             Exit Sub
         End If
-        ' A plain prefix test that rejects equal or nested folders. Syncing one folder into the
-        ' other would copy into itself or delete the source's own contents.
-        If txtSorgente.Text.StartsWith(txtDestinazione.Text) Or txtDestinazione.Text.StartsWith(txtSorgente.Text) Then
+        ' Rejects equal or nested folders: syncing one folder into the other would copy into itself
+        ' or delete the source's own contents. Both paths end in one separator before the prefix
+        ' test, so /tmp/foto and /tmp/foto2 stay independent and a typed trailing separator is ignored.
+        Dim sorgenteSep As String = txtSorgente.Text.TrimEnd(Path.DirectorySeparatorChar) + Path.DirectorySeparatorChar
+        Dim destinazioneSep As String = txtDestinazione.Text.TrimEnd(Path.DirectorySeparatorChar) + Path.DirectorySeparatorChar
+        If sorgenteSep.StartsWith(destinazioneSep) Or destinazioneSep.StartsWith(sorgenteSep) Then
             MsgBox("La cartella di destinazione e quella di origine sono contenute una dentro l'altra oppure coincidono." + vbCrLf + "Specificare due cartelle indipendenti." _
                    , MsgBoxStyle.Information, "Parametri non validi")
             Exit Sub
