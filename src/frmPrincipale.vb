@@ -96,7 +96,11 @@ Public Class frmPrincipale
         ' DoEvents inside Sincronizza lets the Closing event run mid-sync. This flag is what makes
         ' the Closing handler cancel it.
         inesecuzione = True
-        Sincronizza(txtSorgente.Text, txtDestinazione.Text)
+        Try
+            Sincronizza(txtSorgente.Text, txtDestinazione.Text)
+        Catch ex As Exception
+            MsgBox("Sincronizzazione interrotta:" + vbCrLf + ex.Message, MsgBoxStyle.Critical, "Errore")
+        End Try
         inesecuzione = False
 
         lblMessaggioAttesa.Visible = False
@@ -138,6 +142,7 @@ Public Class frmPrincipale
                 If Directory.Exists(destinazione + Path.GetFileName(entry)) Then
                     Sincronizza(entry, destinazione + Path.GetFileName(entry))
                 Else
+                    If File.Exists(destinazione + Path.GetFileName(entry)) Then File.Delete(destinazione + Path.GetFileName(entry))
                     Directory.CreateDirectory(destinazione + Path.GetFileName(entry))
                     CopyDirectory(entry, destinazione + Path.GetFileName(entry))
                     AppendiOutput(Format(Now, "T"), Drawing.Color.Green)
@@ -161,6 +166,7 @@ Public Class frmPrincipale
                         txtOutput.AppendText(" perchè meno recente di quello originale" + vbCrLf)
                     End If
                 Else
+                    If Directory.Exists(destinazione + Path.GetFileName(entry)) Then Directory.Delete(destinazione + Path.GetFileName(entry), True)
                     File.Copy(entry, destinazione + Path.GetFileName(entry), True)
                     AppendiOutput(Format(Now, "T"), Drawing.Color.Green)
                     txtOutput.AppendText(" Copiato il file ")

@@ -209,6 +209,16 @@ Public Class ProveSincronizzazione
         Assert.Equal(100, Directory.GetFiles(Percorso("destinazione")).Length)
         Assert.True(f.Controls("btnAvvia").Enabled)
         Assert.False(f.Controls("lblMessaggioAttesa").Visible)
+
+        ' Un file bloccato interrompe la sincronizzazione con un messaggio; la form torna usabile e chiudibile
+        Scrivi("sorgente/bloccato.txt", "x")
+        Using blocco As New FileStream(Percorso("sorgente/bloccato.txt"), FileMode.Open, FileAccess.Read, FileShare.None)
+            Rispondi()
+            Premi(f, "btnAvvia")
+        End Using
+        Assert.Equal({"Uscita annullata", "Errore"}, titoli)
+        Assert.False(f.inesecuzione)
+        Assert.True(f.Controls("btnAvvia").Enabled)
     End Sub
 
     <Fact>
